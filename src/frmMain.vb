@@ -17,7 +17,7 @@ Public Class frmMain
                 cmbDrives.Items.Add(sDrive)
             End If
         Next
-        ' Selecting an entry raises TextChanged, which fills DrivePath for the label preview.
+        ' Selecting an entry raises SelectedIndexChanged, which fills DrivePath for the label preview.
         cmbDrives.SelectedIndex = 0
     End Sub
     Private Sub HideFile(ByVal strFilePath As String)
@@ -39,7 +39,7 @@ Public Class frmMain
         picIconPreview.AllowDrop = True
     End Sub
 
-    Private Sub cmbDrives_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDrives.TextChanged
+    Private Sub cmbDrives_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDrives.SelectedIndexChanged
         'When the selected item in the combobox is changed, this happens
         DrivePath = cmbDrives.Text
         'Checks the available free space on the specified drive
