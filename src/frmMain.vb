@@ -42,19 +42,22 @@ Public Class frmMain
     Private Sub cmbDrives_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDrives.SelectedIndexChanged
         'When the selected item in the combobox is changed, this happens
         DrivePath = cmbDrives.Text
-        'Checks the available free space on the specified drive
-        Dim DriveSpaceFree As Long = My.Computer.FileSystem.GetDriveInfo(cmbDrives.Text).AvailableFreeSpace
-        Dim DriveSizeMax As Long = My.Computer.FileSystem.GetDriveInfo(cmbDrives.Text).TotalSize
-        ' Format rounds to two decimals and the text becomes a Double again; 8589934592 bytes free
-        ' / 1073741824 gives 8.
-        Dim strFileSize As Double = Format((DriveSpaceFree / 1073741824), "0.00")
-        Dim strDriveSize As Double = Format((DriveSizeMax / 1073741824), "0.00")
-        lblDriveSize.Text = strFileSize.ToString & " GB free" & " of " & strDriveSize.ToString & " GB"
-        Dim usage As Integer
-        ' Percent used, from the rounded GB values: 8 free of 32 gives 100 - 25 = 75. The bar
-        ' keeps its default 0 to 100 range.
-        usage = 100 - ((strFileSize / strDriveSize) * 100)
-        prbDriveSize.Value = usage
+        ' A drive that was removed or is no longer ready has no space to read.
+        If My.Computer.FileSystem.GetDriveInfo(cmbDrives.Text).IsReady = True Then
+            'Checks the available free space on the specified drive
+            Dim DriveSpaceFree As Long = My.Computer.FileSystem.GetDriveInfo(cmbDrives.Text).AvailableFreeSpace
+            Dim DriveSizeMax As Long = My.Computer.FileSystem.GetDriveInfo(cmbDrives.Text).TotalSize
+            ' Format rounds to two decimals and the text becomes a Double again; 8589934592 bytes free
+            ' / 1073741824 gives 8.
+            Dim strFileSize As Double = Format((DriveSpaceFree / 1073741824), "0.00")
+            Dim strDriveSize As Double = Format((DriveSizeMax / 1073741824), "0.00")
+            lblDriveSize.Text = strFileSize.ToString & " GB free" & " of " & strDriveSize.ToString & " GB"
+            Dim usage As Integer
+            ' Percent used, from the rounded GB values: 8 free of 32 gives 100 - 25 = 75. The bar
+            ' keeps its default 0 to 100 range.
+            usage = 100 - ((strFileSize / strDriveSize) * 100)
+            prbDriveSize.Value = usage
+        End If
         'If not drive is selected then disable Textboxes and the Browse button
         If My.Computer.FileSystem.GetDriveInfo(cmbDrives.Text).IsReady = True Then
             txtUSBIcon.Enabled = True
@@ -91,8 +94,6 @@ Public Class frmMain
         For i = 0 To MyFiles.Length - 1
             ' Check if is an Icon file
             If Path.GetExtension(MyFiles(i)) = ".ico" Then
-                ' IconPath must be set before the text, because the TextChanged handler loads the
-                ' preview from IconPath, not from the box.
                 IconPath = MyFiles(i)
                 txtUSBIcon.Text = IconPath
             Else
@@ -106,7 +107,11 @@ Public Class frmMain
     End Sub
 
     Private Sub txtUSBIcon_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtUSBIcon.TextChanged
-        picIconPreview.Image = Image.FromFile(IconPath)
+        ' The box is read as it is typed in, so only a path to a file is loaded.
+        IconPath = txtUSBIcon.Text
+        If File.Exists(IconPath) Then
+            picIconPreview.Image = Image.FromFile(IconPath)
+        End If
         SafeIconPath = Path.GetFileName(IconPath)
     End Sub
 
@@ -155,12 +160,14 @@ Public Class frmMain
             objWriter.WriteLine("")
             ' Only the file name is written, because the icon was copied to the root beside this
             ' file.
-            objWriter.Write("Icon=" & SafeIconPath)
-            objWriter.WriteLine("")
+            If File.Exists(IconPath) Then
+                objWriter.Write("Icon=" & SafeIconPath)
+                objWriter.WriteLine("")
+            End If
             objWriter.Close()
 
             'hides icon and autorun
-            HideFile(DrivePath & SafeIconPath)
+            If File.Exists(IconPath) Then HideFile(DrivePath & SafeIconPath)
             HideFile(DrivePath & "autorun.inf")
 
             MsgBox("Proccess Complete")

@@ -143,8 +143,13 @@ Public Class frmMainTests
         Using form = Open()
             Dim drive = SelectTempDrive(form)
             form.txtUSBLabel.Text = "MyStick"
+            ' Without an icon only the name is written.
+            Assert.Equal({"Proccess Complete"}, Answer(form, AddressOf form.btnCompile.PerformClick))
+            Assert.Equal({"[autorun]", "Label=MyStick"}, File.ReadAllLines(drive & "autorun.inf"))
+            ' A path typed into the Icon box is taken once it names a file.
             Dim ico = IconFile(form)
-            Drop(form, ico)
+            form.txtUSBIcon.Text = Path.GetDirectoryName(ico)
+            form.txtUSBIcon.Text = ico
             ' The second run goes over the hidden files of the first.
             For run = 1 To 2
                 Assert.Equal({"Proccess Complete"}, Answer(form, AddressOf form.btnCompile.PerformClick))
