@@ -93,7 +93,7 @@ Public Class frmMain
         ' Get the file name
         For i = 0 To MyFiles.Length - 1
             ' Check if is an Icon file
-            If Path.GetExtension(MyFiles(i)) = ".ico" Then
+            If Path.GetExtension(MyFiles(i)).ToLower = ".ico" Then
                 IconPath = MyFiles(i)
                 txtUSBIcon.Text = IconPath
             Else
@@ -110,7 +110,9 @@ Public Class frmMain
         ' The box is read as it is typed in, so only a path to a file is loaded.
         IconPath = txtUSBIcon.Text
         If File.Exists(IconPath) Then
+            Dim OldImage As Image = picIconPreview.Image
             picIconPreview.Image = Image.FromFile(IconPath)
+            OldImage.Dispose()
         End If
         SafeIconPath = Path.GetFileName(IconPath)
     End Sub
@@ -153,18 +155,19 @@ Public Class frmMain
             'creates new autorun.inf in root of drive
             File.Create(DrivePath & "autorun.inf").Dispose()
             'writes to autorun.inf
-            Dim objWriter As New System.IO.StreamWriter(DrivePath & "autorun.inf")
-            objWriter.Write("[autorun]")
-            objWriter.WriteLine("")
-            objWriter.Write("Label=" & txtUSBLabel.Text)
-            objWriter.WriteLine("")
-            ' Only the file name is written, because the icon was copied to the root beside this
-            ' file.
-            If File.Exists(IconPath) Then
-                objWriter.Write("Icon=" & SafeIconPath)
+            Using objWriter As New System.IO.StreamWriter(DrivePath & "autorun.inf")
+                objWriter.Write("[autorun]")
                 objWriter.WriteLine("")
-            End If
-            objWriter.Close()
+                objWriter.Write("Label=" & txtUSBLabel.Text)
+                objWriter.WriteLine("")
+                ' Only the file name is written, because the icon was copied to the root beside this
+                ' file.
+                If File.Exists(IconPath) Then
+                    objWriter.Write("Icon=" & SafeIconPath)
+                    objWriter.WriteLine("")
+                End If
+                objWriter.Close()
+            End Using
 
             'hides icon and autorun
             If File.Exists(IconPath) Then HideFile(DrivePath & SafeIconPath)
