@@ -39,7 +39,7 @@ Public Class frmMain
         picIconPreview.AllowDrop = True
     End Sub
 
-    Private Sub cmbDrives_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDrives.SelectedIndexChanged
+    Private Sub cmbDrives_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDrives.SelectedIndexChanged
         'When the selected item in the combobox is changed, this happens
         DrivePath = cmbDrives.Text
         ' A drive that was removed or is no longer ready has no space to read.
