@@ -49,13 +49,13 @@ Public Class frmMain
             Dim DriveSizeMax As Long = My.Computer.FileSystem.GetDriveInfo(cmbDrives.Text).TotalSize
             ' Format rounds to two decimals and the text becomes a Double again; 8589934592 bytes free
             ' / 1073741824 gives 8.
-            Dim strFileSize As Double = Format((DriveSpaceFree / 1073741824), "0.00")
-            Dim strDriveSize As Double = Format((DriveSizeMax / 1073741824), "0.00")
-            lblDriveSize.Text = strFileSize.ToString & " GB free" & " of " & strDriveSize.ToString & " GB"
+            Dim DriveSpaceFreeGB As Double = Format((DriveSpaceFree / 1073741824), "0.00")
+            Dim DriveSizeMaxGB As Double = Format((DriveSizeMax / 1073741824), "0.00")
+            lblDriveSize.Text = DriveSpaceFreeGB.ToString & " GB free" & " of " & DriveSizeMaxGB.ToString & " GB"
             Dim usage As Integer
             ' Percent used, from the rounded GB values: 8 free of 32 gives 100 - 25 = 75. The bar
             ' keeps its default 0 to 100 range.
-            usage = 100 - ((strFileSize / strDriveSize) * 100)
+            usage = 100 - ((DriveSpaceFreeGB / DriveSizeMaxGB) * 100)
             prbDriveSize.Value = usage
         End If
         'If not drive is selected then disable Textboxes and the Browse button
